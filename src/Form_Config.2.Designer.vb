@@ -1,0 +1,55 @@
+Partial Class Form_Config
+    Inherits System.Windows.Forms.Form
+
+    Private WithEvents Trk_Red As System.Windows.Forms.TrackBar
+    Private WithEvents Trk_Green As System.Windows.Forms.TrackBar
+    Private WithEvents Trk_Blue As System.Windows.Forms.TrackBar
+    Private WithEvents Txt_Hex_Value As System.Windows.Forms.TextBox
+    Friend WithEvents Cmd_Send_To_UCDeck As DormeVan.Control_Button
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents Txt_AutoSwitchOffTime As DormeVan.Control_TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Chk_Auto_Switch_Off_Enabled As System.Windows.Forms.CheckBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Txt_MaxJogFeed As DormeVan.Control_TextBox
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents Cmb_Probing_Method As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Cmb_MpgContinous_Toggle_Method As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TabControllerSettings2 As System.Windows.Forms.TabPage
+    Friend WithEvents Chk_AdvancedHoming As DormeVan.Control_CheckBox
+    Friend WithEvents Chk_HomeAllConfirmationRequired As DormeVan.Control_CheckBox
+    Friend WithEvents TabControllerSettings3 As System.Windows.Forms.TabPage
+    Friend WithEvents Control_UCDeck_Button1 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button2 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Pnl_Main_Screen1 As System.Windows.Forms.Panel
+    Friend WithEvents Cmb_S1_B109 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B108 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B107 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B106 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B105 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B104 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B103 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B102 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S1_B101 As System.Windows.Forms.ComboBox
+    Friend WithEvents Control_UCDeck_Button8 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button9 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button10 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button11 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button12 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button7 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button6 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button5 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Control_UCDeck_Button4 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Cmb_S1_B100 As System.Windows.Forms.ComboBox
+    Friend WithEvents Control_UCDeck_Button3 As DormeVan.Control_UCDeck_Button
+    Friend WithEvents Pnl_Main_Screen2 As System.Windows.Forms.Panel
+    Friend WithEvents Cmb_S2_B109 As System.Windows.Forms.ComboBox
+    Friend WithEvents Cmb_S2_B108 As System.Windows.Forms.ComboBox
+End Class
