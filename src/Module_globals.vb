@@ -139,11 +139,27 @@ Public Module Module_globals
     End Class
 
     Sub Add_Actions_Screen_1()
-
+        Dim _A As New List(Of Class_Actions) From {
+            New Class_Actions With {.ScreenNum = 1, .Sender = 100, .State = 1, .UccncButton = 522, .UccncMessage = "Feed Hold Toggle", .CycleSafe = True},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 101, .State = 1, .UccncButton = 114, .UccncMessage = "Spindle (M3) Spindle Toggle", .CycleSafe = True},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 102, .State = 1, .UccncButton = 116, .UccncMessage = "Mist (M7) Toggle", .CycleSafe = True},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 103, .State = 1, .UccncButton = 117, .UccncMessage = "Flood (M8) Toggle", .CycleSafe = True},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 105, .State = 1, .UccncButton = 128, .UccncMessage = "Cycle Start", .CycleSafe = False},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 106, .State = 1, .UccncButton = -1, .UccncMessage = "Hold & Stop", .CycleSafe = True},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 108, .State = 1, .UccncButton = -26, .UccncMessage = "", .CycleSafe = False},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 109, .State = 1, .UccncButton = 144, .UccncMessage = "Reset Toggle", .CycleSafe = True},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 158, .State = 1, .UccncButton = 218, .UccncMessage = "Zero Work Time", .CycleSafe = True},
+            New Class_Actions With {.ScreenNum = 1, .Sender = 11, .State = 1, .UccncButton = -58, .UccncMessage = "Run From Here", .CycleSafe = False}}
+        Actions.AddRange(_A)
     End Sub
 
     Sub Add_Actions_Screen_2()
-
+        Dim _A As New List(Of Class_Actions) From {
+            New Class_Actions With {.ScreenNum = 2, .Sender = 100, .State = 1, .UccncButton = 555, .UccncMessage = "Reload File", .CycleSafe = False},
+            New Class_Actions With {.ScreenNum = 2, .Sender = 103, .State = 1, .UccncButton = -56, .UccncMessage = "Previous Work Offset", .CycleSafe = False},
+            New Class_Actions With {.ScreenNum = 2, .Sender = 105, .State = 1, .UccncButton = -58, .UccncMessage = "Run From Here", .CycleSafe = False},
+            New Class_Actions With {.ScreenNum = 2, .Sender = 108, .State = 1, .UccncButton = -57, .UccncMessage = "Next Work Offset", .CycleSafe = False}}
+        Actions.AddRange(_A)
     End Sub
 
     Sub Add_Actions_Screen_3()
@@ -796,7 +812,11 @@ Public Module Module_globals
     End Sub
 
     Sub log(ByVal txt As String)
-
+        Try
+            Create_Directory(glob.App_Folders.Logs)
+            File.AppendAllText(glob.App_Folders.Logs & "UCDeck.log", Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & txt & Environment.NewLine)
+        Catch ex As Exception
+        End Try
     End Sub
 
 End Module
