@@ -22,11 +22,12 @@ Public MustInherit Class PluginTest
         Actions.Clear()
     End Sub
 
-    ''' <summary>Closes what a test left open, failed or not.</summary>
+    ''' <summary>Closes what a test left open, failed or not, and removes its folder.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each openForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             openForm.Close()
         Next
+        Directory.Delete(Folder, True)
     End Sub
 
     ''' <summary>What the host does first: hands the plug-in its interface, homing combos X, Y, Z.</summary>
