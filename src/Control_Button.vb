@@ -157,13 +157,17 @@ Public Class Control_Button
 
             Dim textBrush As SolidBrush = New SolidBrush(_ButtonEnabledTextColor)
             Dim labelText As String = ""
-            ' Each redraw replaces the text label, so only the newest label and its handlers stay
-            ' on the button.
-            For Each lbl As Label In Controls.OfType(Of Label)()
-                lbl.Dispose()
-            Next
-
-            Dim newLable As New Label
+            ' Each redraw reuses the text label, so the label that took a press is still there to
+            ' take its release.
+            Dim newLable As Label = Controls.OfType(Of Label)().FirstOrDefault()
+            If newLable Is Nothing Then
+                newLable = New Label
+                ' The label covers the face and takes the mouse, so its events are routed back into
+                ' the button's own press and release handling.
+                AddHandler newLable.MouseDown, AddressOf Control_Button_MouseDown
+                AddHandler newLable.MouseUp, AddressOf Control_Button_MouseUp
+                AddHandler newLable.MouseLeave, AddressOf Control_Button_MouseLeave
+            End If
             If Enabled Then
                 newLable.ForeColor = _ButtonEnabledTextColor
                 textBrush = New SolidBrush(_ButtonEnabledTextColor)
@@ -234,11 +238,6 @@ Public Class Control_Button
             Image = drawingArea
 
             Controls.Add(newLable)
-            ' The label covers the face and takes the mouse, so its events are routed back into
-            ' the button's own press and release handling.
-            AddHandler newLable.MouseDown, AddressOf Control_Button_MouseDown
-            AddHandler newLable.MouseUp, AddressOf Control_Button_MouseUp
-            AddHandler newLable.MouseLeave, AddressOf Control_Button_MouseLeave
             Refresh()
             Drawing = False
         End If
