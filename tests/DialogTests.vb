@@ -85,6 +85,7 @@ Public Class DialogTests
         Assert.True(dialog.Chk_AxisHealthCheck.Visible)
         Assert.True(dialog.Chk_AxisHealthCheck.Checked)
         ClickOn(dialog.Btn_Save_And_Close)
+        Assert.False(dialog.Visible)
         Assert.Equal("True", DecodeString(pM.AxisHealthCheck, glob.App_Details.Guid))
         Assert.True(plugin.AxisHealthCheckEnabled)
 
