@@ -20,11 +20,15 @@ Public Class ControlTests
     End Sub
 
     <Fact>
-    Public Sub A_button_raises_Click_only_while_enabled_and_shows_its_switch_label()
+    Public Sub A_button_pressed_and_released_on_its_face_clicks_only_while_enabled_and_shows_its_switch_label()
         Dim button As New Control_Button With {.Size = New Size(100, 40)}
         Dim clicks As Integer = 0
         AddHandler button.Click, Sub(sender, e) clicks += 1
-        ClickOn(button)
+        Dim face As Label = button.Controls.OfType(Of Label)().Single()
+        Dim leftButton As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+        Raise(face, "OnMouseDown", leftButton)
+        Assert.Same(face, button.Controls.OfType(Of Label)().Single())
+        Raise(face, "OnMouseUp", leftButton)
         button.Enabled = False
         ClickOn(button)
         Assert.Equal(1, clicks)
