@@ -166,11 +166,12 @@ Public Class DialogTests
         Dim dialog As Form_Config = OpenDialog(StartPlugin())
         dialog.Txt_Machine_Name.Text = "Unsaved"
         dialog.Cmb_S1_B100.SelectedIndex = 0
-        Dim messages As New List(Of Form)
+        ' Mono's message box keeps its text in the field msgbox_text.
+        Dim messages As New List(Of String)
         Dim closeMessage As EventHandler =
             Sub(sender, e)
                 For Each message As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) TypeOf f IsNot Form_Config).ToList()
-                    messages.Add(message)
+                    messages.Add(message.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(message))
                     message.Close()
                 Next
             End Sub
@@ -178,7 +179,7 @@ Public Class DialogTests
         ClickOn(dialog.Btn_Save_And_Stay)
         ClickOn(dialog.Btn_Save_And_Close)
         RemoveHandler Application.Idle, closeMessage
-        Assert.Equal(2, messages.Count)
+        Assert.Equal({"All buttons must be assigned!", "All buttons must be assigned!"}, messages)
         Assert.Equal("", pM.MachineName)
         Assert.False(File.Exists(glob.App_Files.App_Config))
         Assert.True(dialog.Visible)
