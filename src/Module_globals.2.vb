@@ -613,11 +613,11 @@ Public Module Module_globals
         ' When no line matches, Find returns Nothing, and VB string comparison treats Nothing as
         ' equal to "". A setting missing from the macro therefore yields 0 rather than an error.
         If Not strOutput = "" Then
-            ' Stripping the four tokens leaves only the number and its spaces, so "double parkZ =
-            ' 25.5;" becomes "  25.5" and yields 25.5. CDbl parses with the current culture. Any
-            ' other text left on the line, such as a trailing comment, makes CDbl throw, and
-            ' Load_Parking_Macros has no handler, so that exception reaches its caller.
-            pos = CDbl(strOutput.Replace("double", "").Replace(pType, "").Replace("=", "").Replace(";", ""))
+            ' Stripping the four tokens leaves the number and its spaces, so "double parkZ =
+            ' 25.5;" becomes "  25.5" and yields 25.5. Val reads the number at the start with a
+            ' period decimal, whatever the culture, as the macro's code writes it, and stops at
+            ' other text left on the line, such as a trailing comment.
+            pos = Val(strOutput.Replace("double", "").Replace(pType, "").Replace("=", "").Replace(";", ""))
 
         End If
 
@@ -642,19 +642,19 @@ Public Module Module_globals
         ' file.
         If Not d = -1 Then
             ' The matched line is rewritten whole, which drops its indentation and anything else
-            ' on it. The value is formatted with the current culture, the same culture CDbl reads
-            ' it back with in Find_Parking_Position.
-            pL.MacroLines(d) = "double parkX = " & pL.PosX & ";"
+            ' on it. The value is written with a period decimal whatever the culture, as
+            ' Find_Parking_Position reads it back.
+            pL.MacroLines(d) = "double parkX = " & pL.PosX.ToString(Globalization.CultureInfo.InvariantCulture) & ";"
 
         End If
 
         Dim c As Integer = pLines.FindIndex(Function(v) v.Contains("double") AndAlso v.Contains("parkY") AndAlso v.Contains("=") AndAlso v.Contains(";"))
         If Not c = -1 Then
-            pL.MacroLines(c) = "double parkY = " & pL.PosY & ";"
+            pL.MacroLines(c) = "double parkY = " & pL.PosY.ToString(Globalization.CultureInfo.InvariantCulture) & ";"
         End If
         Dim b As Integer = pLines.FindIndex(Function(v) v.Contains("double") AndAlso v.Contains("parkZ") AndAlso v.Contains("=") AndAlso v.Contains(";"))
         If Not b = -1 Then
-            pL.MacroLines(b) = "double parkZ = " & pL.PosZ & ";"
+            pL.MacroLines(b) = "double parkZ = " & pL.PosZ.ToString(Globalization.CultureInfo.InvariantCulture) & ";"
         End If
     End Sub
 

@@ -740,11 +740,11 @@ Public Module Module_globals
         ' When no line matches, Find returns Nothing, and VB string comparison treats Nothing as
         ' equal to "". The position then stays 0.
         If _s <> "" Then
-            ' Every occurrence of the four tokens is stripped, and the remainder is converted
-            ' implicitly to Double using the current culture. Example: "double parkZ = 25.5;"
-            ' leaves "   25.5", which reads as 25.5. A remainder that is not a number throws
-            ' InvalidCastException, and nothing in this module catches it.
-            _p = _s.Replace("double", "").Replace(pType, "").Replace("=", "").Replace(";", "")
+            ' Every occurrence of the four tokens is stripped, and Val reads the number at the
+            ' start of the remainder with a period decimal, whatever the culture, as the macro's
+            ' code writes it. Example: "double parkZ = 25.5; // mm" leaves "   25.5  // mm", which
+            ' reads as 25.5. A remainder that does not start with a number reads as 0.
+            _p = Val(_s.Replace("double", "").Replace(pType, "").Replace("=", "").Replace(";", ""))
         End If
         Return _p
     End Function
@@ -758,18 +758,17 @@ Public Module Module_globals
         ' and no line is added for it.
         If _i <> (-1) Then
             ' The whole matched line is replaced, so any indentation or trailing text on it is
-            ' dropped. PosX is formatted with the current culture, the same culture
-            ' Find_Parking_Position parses with. For example, 12.5 becomes "double parkX = 12.5;"
-            ' under a culture with a period decimal separator.
-            pL.MacroLines(_i) = "double parkX = " & pL.PosX & ";"
+            ' dropped. PosX is written with a period decimal whatever the culture, as
+            ' Find_Parking_Position reads it. For example, 12.5 becomes "double parkX = 12.5;".
+            pL.MacroLines(_i) = "double parkX = " & pL.PosX.ToString(Globalization.CultureInfo.InvariantCulture) & ";"
         End If
         _i = _t.FindIndex(Function(v) v.Contains("double") AndAlso v.Contains("parkY") AndAlso v.Contains("=") AndAlso v.Contains(";"))
         If _i <> (-1) Then
-            pL.MacroLines(_i) = "double parkY = " & pL.PosY & ";"
+            pL.MacroLines(_i) = "double parkY = " & pL.PosY.ToString(Globalization.CultureInfo.InvariantCulture) & ";"
         End If
         _i = _t.FindIndex(Function(v) v.Contains("double") AndAlso v.Contains("parkZ") AndAlso v.Contains("=") AndAlso v.Contains(";"))
         If _i <> (-1) Then
-            pL.MacroLines(_i) = "double parkZ = " & pL.PosZ & ";"
+            pL.MacroLines(_i) = "double parkZ = " & pL.PosZ.ToString(Globalization.CultureInfo.InvariantCulture) & ";"
         End If
     End Sub
 

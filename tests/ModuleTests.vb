@@ -92,9 +92,12 @@ Public Class ModuleTests
     Public Sub Parking_positions_are_read_from_the_profile_macros_and_written_back()
         Dim profile As String = "Test_" & Guid.NewGuid.ToString("N")
         Dim macros As String = Path.Combine(Application.StartupPath, "Profiles", "Macro_" & profile) & Path.DirectorySeparatorChar
-        Dim park1 = {"// park 1", "double parkX = 10.5;", "double parkY = 20;", "double parkZ = -5;", "exec.Code(""G0"");"}
+        Dim park1 = {"// park 1", "double parkX = 10.5;", "double parkY = 20; // mm", "double parkZ = -5;", "exec.Code(""G0"");"}
         Dim park2 = {"double parkX = 1;", "double parkY = 2;", "double parkZ = 3;"}
         Directory.CreateDirectory(macros)
+        ' The macros are code, with a period decimal whatever the machine's culture.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
             File.WriteAllLines(macros & "M200.txt", park1)
             File.WriteAllLines(macros & "M201.txt", park2)
@@ -105,9 +108,11 @@ Public Class ModuleTests
             ParkingInfo.P1.PosX = 12.25
             Update_Parking_Macro(profile & ".pro", "M200")
             park1(1) = "double parkX = 12.25;"
+            park1(2) = "double parkY = 20;"
             Assert.Equal(park1, File.ReadAllLines(macros & "M200.txt"))
             Assert.Equal(park2, File.ReadAllLines(macros & "M201.txt"))
         Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
             Directory.Delete(macros, True)
         End Try
     End Sub
