@@ -38,5 +38,11 @@ Public Class ControlTests
         Assert.Equal("ON", button.Controls.OfType(Of Label)().Single().Text)
         button._SwitchStatus = False
         Assert.Equal("OFF", button.Controls.OfType(Of Label)().Single().Text)
+
+        ' Turning a flashing LED off keeps the face label.
+        button._LedVisible = True
+        button._LedFlashing = True
+        button._LedFlashing = False
+        Assert.Equal("OFF", button.Controls.OfType(Of Label)().Single().Text)
     End Sub
 End Class
