@@ -145,7 +145,7 @@ Public Partial Class Control_Tabs
                 Next
         End Select
 
-        e.Graphics.DrawImage(objBitmap.Clone, 0, 0)
+        e.Graphics.DrawImage(objBitmap, 0, 0)
         objGraphics.Dispose()
         objBitmap.Dispose()
 
