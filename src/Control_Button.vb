@@ -153,9 +153,13 @@ Public Class Control_Button
             ' The LED is painted into the new bitmap before it becomes Image, so the border, fill
             ' and LED appear together.
             DrawLed(drawingArea)
+            g.Dispose()
+            borderColor.Dispose()
+            borderShadowColor.Dispose()
+            topTolower.Dispose()
 
 
-            Dim textBrush As SolidBrush = New SolidBrush(_ButtonEnabledTextColor)
+            Dim textBrush As SolidBrush
             Dim labelText As String = ""
             ' Each redraw reuses the text label, so the label that took a press is still there to
             ' take its release.
@@ -193,6 +197,7 @@ Public Class Control_Button
                     labelText = _Text
                 End If
             End If
+            textBrush.Dispose()
             newLable.Enabled = True
             newLable.Name = "lbl1"
             newLable.BackColor = Color.Transparent
@@ -262,6 +267,7 @@ Public Class Control_Button
 
         objPath.CloseAllFigures()
         objGraphics.DrawPath(objPen, objPath)
+        objPath.Dispose()
     End Sub
     Private Sub DrawLed(img As Image)
         Dim objgraph As Graphics = Graphics.FromImage(img)
@@ -330,7 +336,10 @@ Public Class Control_Button
             objPath.AddArc(ledArea.Left, ledArea.Bottom - 5, 5, 5, 90, 90)
             objPath.CloseAllFigures()
             objgraph.FillPath(ledColor, objPath)
+            ledColor.Dispose()
+            objPath.Dispose()
         End If
+        objgraph.Dispose()
         ' Image is reassigned and refreshed even when the LED is hidden, so the caller's bitmap is
         ' always what gets shown.
         Image = img
