@@ -229,6 +229,10 @@ Partial Friend Class Form_Config
             End If
 
         End If
+        myBrush.Dispose()
+        greyBrush.Dispose()
+        foreBrush.Dispose()
+        greyForeBrush.Dispose()
     End Sub
 
     Private Sub Cmb_DrawItem(sender As System.Object, e As System.Windows.Forms.DrawItemEventArgs) Handles Cmb_S1_B109.DrawItem, Cmb_S1_B108.DrawItem, Cmb_S1_B107.DrawItem, Cmb_S1_B106.DrawItem, Cmb_S1_B105.DrawItem, Cmb_S1_B104.DrawItem, Cmb_S1_B103.DrawItem, Cmb_S1_B102.DrawItem, Cmb_S1_B101.DrawItem, Cmb_S1_B100.DrawItem, Cmb_S2_B109.DrawItem, Cmb_S2_B108.DrawItem, Cmb_S2_B107.DrawItem, Cmb_S2_B106.DrawItem, Cmb_S2_B105.DrawItem, Cmb_S2_B104.DrawItem, Cmb_S2_B103.DrawItem, Cmb_S2_B102.DrawItem, Cmb_S2_B101.DrawItem, Cmb_S2_B100.DrawItem
@@ -280,6 +284,11 @@ Partial Friend Class Form_Config
             End If
 
         End If
+        myBrush.Dispose()
+        greyBrush.Dispose()
+        foreBrush.Dispose()
+        greyForeBrush.Dispose()
+        yellowBrush.Dispose()
     End Sub
 
 
