@@ -209,7 +209,7 @@ Module Module_axisHealthCheck
     ''' this check and keeps, per axis, whichever diff is closer to zero in Best. BestAxisHealth is
     ''' changed in place, so it and its axis objects must not be Nothing.
     ''' </summary>
-    Sub Save_Axis_Healt_Result(ByVal aH As Axis_Health, ByVal TodayAxisHealth As List(Of Axis_Health), ByRef LastAxisHealth As Axis_Health_Best_Last, ByRef BestAxisHealth As Axis_Health_Best_Last)
+    Sub Save_Axis_Health_Result(ByVal aH As Axis_Health, ByVal TodayAxisHealth As List(Of Axis_Health), ByRef LastAxisHealth As Axis_Health_Best_Last, ByRef BestAxisHealth As Axis_Health_Best_Last)
         aH.UCCNC_SessionGUID = glob.App_Session_Guid
         aH.UCCNC_SN = glob.App_UCCNC_Info.UCCNCSerialNumber
         aH.checkDate = Now.ToString("yyyy-MM-dd HH:mm:ss")

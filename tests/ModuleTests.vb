@@ -66,9 +66,9 @@ Public Class ModuleTests
         Dim today As New List(Of Axis_Health)
         Dim last As New Axis_Health_Best_Last
         Dim best As New Axis_Health_Best_Last
-        Save_Axis_Healt_Result(Check(-0.04, 0.02), today, last, best)
+        Save_Axis_Health_Result(Check(-0.04, 0.02), today, last, best)
         Assert.Equal(-0.04, Load_Best_Axis_Health().X_Axis.diff)
-        Save_Axis_Healt_Result(Check(0.03, -0.02), today, last, best)
+        Save_Axis_Health_Result(Check(0.03, -0.02), today, last, best)
 
         Assert.Equal({-0.04, 0.03}, Load_Today_Axis_Health().Select(Function(h) h.X_Axis.diff))
         Dim loadedLast As Axis_Health_Best_Last = Load_Last_Axis_Health()
@@ -80,7 +80,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub The_axis_health_records_gather_every_day_file_but_the_last_and_the_best()
-        Save_Axis_Healt_Result(Check(0.1, 0), New List(Of Axis_Health), New Axis_Health_Best_Last, New Axis_Health_Best_Last)
+        Save_Axis_Health_Result(Check(0.1, 0), New List(Of Axis_Health), New Axis_Health_Best_Last, New Axis_Health_Best_Last)
         File.Copy(Get_Current_Axis_Health_File(), glob.App_Folders.AxisHealth & "AxisHealth_2020_01_01.json")
         File.WriteAllText(glob.App_Folders.AxisHealth & "AxisHealth_2020_01_02.json", "[{")
         Assert.Equal({"AxisHealth_2020_01_01.json", "AxisHealth_2020_01_02.json", Path.GetFileName(Get_Current_Axis_Health_File())},
