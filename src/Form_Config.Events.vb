@@ -110,12 +110,11 @@ Partial Friend Class Form_Config
     End Sub
 
     ''' <summary>
-    ''' Packs the colour into 16-bit RGB565. The first value keeps 5 bits, the second 6 bits and the
-    ''' third 5 bits. setRGB passes green as the second argument and blue as the third. For example,
-    ''' 255,128,64 gives (31&lt;&lt;11) Or (32&lt;&lt;5) Or 8 = 64520, which is "FC08".
+    ''' Packs the colour into 16-bit RGB565: red keeps 5 bits, green 6 bits and blue 5 bits. For
+    ''' example, 255,128,64 gives (31&lt;&lt;11) Or (32&lt;&lt;5) Or 8 = 64520, which is "FC08".
     ''' </summary>
-    Private Function showHEX(ByVal r As Byte, ByVal b As Byte, ByVal g As Byte)
-        Return Convert.ToInt32((((r \ 8) << 11) Or ((b \ 4) << 5) Or (g \ 8))).ToString("X")
+    Private Function showHEX(ByVal r As Byte, ByVal g As Byte, ByVal b As Byte) As String
+        Return (((r \ 8) << 11) Or ((g \ 4) << 5) Or (b \ 8)).ToString("X")
     End Function
 
     Private Sub trackBarRed_Scroll(sender As System.Object, e As System.EventArgs) Handles Trk_Red.Scroll
