@@ -17,8 +17,8 @@ Public Partial Class Control_Tabs
     End Function
 
 
-    Dim WM_SETFONT As Object = &H30 'Windows WM_SETFONT message
-    Dim WM_FONTCHANGE As Object = 29 'Windows WM_FONTCHANGE message
+    Dim WM_SETFONT As Integer = &H30 'Windows WM_SETFONT message
+    Dim WM_FONTCHANGE As Integer = 29 'Windows WM_FONTCHANGE message
 
     Dim Prop_BorderColor As Color
     Dim Prop_ActiveBackgroundColor As Color
