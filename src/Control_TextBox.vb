@@ -23,7 +23,7 @@ Public Class Control_TextBox
 
     Private Sub Control_TextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If NumbersOnly = True Then
-            If Not Asc(e.KeyChar) = 8 Then 'Allow backspace
+            If e.KeyChar <> ControlChars.Back Then 'Allow backspace
                 ' Only digits 0-9 and backspace get through; minus and decimal point are rejected
                 ' too.
                 If Asc(e.KeyChar) < 48 OrElse Asc(e.KeyChar) > 57 Then 'numbers by ASCII 48-57

@@ -42,8 +42,8 @@ Partial Friend Class Form_Config
 
     Private Sub Txt_AdminPassword_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Txt_AdminPassword.KeyDown
 
-        ' Key code 13 is Enter, so the password is only checked when the operator presses Enter.
-        If e.KeyCode = 13 Then
+        ' The password is only checked when the operator presses Enter.
+        If e.KeyCode = Keys.Enter Then
             ' A wrong entry gives no message and leaves the health check hidden.
             If Txt_AdminPassword.Text = "ADMIN_PASSWORD_PLACEHOLDER" Then
                 Chk_AxisHealthCheck.Visible = True
