@@ -1,14 +1,5 @@
 Public Class Control_TextBox
-    Dim _xP As Boolean
-
-    Public Property xP() As Boolean
-        Get
-            Return _xP
-        End Get
-        Set(ByVal value As Boolean)
-            _xP = value
-        End Set
-    End Property
+    Dim _NumbersOnly As Boolean
 
     Private Sub Control_TextBox_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
 
@@ -55,11 +46,10 @@ Public Class Control_TextBox
 
     Public Property NumbersOnly() As Boolean
         Get
-            ' NumbersOnly and xP read and write the same flag.
-            Return xP
+            Return _NumbersOnly
         End Get
         Set(ByVal value As Boolean)
-            xP = value
+            _NumbersOnly = value
         End Set
     End Property
 End Class
