@@ -117,15 +117,15 @@ Partial Friend Class Form_Config
         Return (((r \ 8) << 11) Or ((g \ 4) << 5) Or (b \ 8)).ToString("X")
     End Function
 
-    Private Sub trackBarRed_Scroll(sender As System.Object, e As System.EventArgs) Handles Trk_Red.Scroll
+    Private Sub Trk_Red_Scroll(sender As System.Object, e As System.EventArgs) Handles Trk_Red.Scroll
         setRGB()
     End Sub
 
-    Private Sub trackBarGreen_Scroll(sender As System.Object, e As System.EventArgs) Handles Trk_Green.Scroll
+    Private Sub Trk_Green_Scroll(sender As System.Object, e As System.EventArgs) Handles Trk_Green.Scroll
         setRGB()
     End Sub
 
-    Private Sub trackBarBlue_Scroll(sender As System.Object, e As System.EventArgs) Handles Trk_Blue.Scroll
+    Private Sub Trk_Blue_Scroll(sender As System.Object, e As System.EventArgs) Handles Trk_Blue.Scroll
         setRGB()
     End Sub
 
@@ -291,7 +291,7 @@ Partial Friend Class Form_Config
     End Sub
 
 
-    Private Sub Cmb_S1_B100_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cmb_S1_B109.SelectedValueChanged, Cmb_S1_B108.SelectedValueChanged, Cmb_S1_B107.SelectedValueChanged, Cmb_S1_B106.SelectedValueChanged, Cmb_S1_B105.SelectedValueChanged, Cmb_S1_B104.SelectedValueChanged, Cmb_S1_B103.SelectedValueChanged, Cmb_S1_B102.SelectedValueChanged, Cmb_S1_B101.SelectedValueChanged, Cmb_S1_B100.SelectedValueChanged, Cmb_S2_B109.SelectedValueChanged, Cmb_S2_B108.SelectedValueChanged, Cmb_S2_B107.SelectedValueChanged, Cmb_S2_B106.SelectedValueChanged, Cmb_S2_B105.SelectedValueChanged, Cmb_S2_B104.SelectedValueChanged, Cmb_S2_B103.SelectedValueChanged, Cmb_S2_B102.SelectedValueChanged, Cmb_S2_B101.SelectedValueChanged, Cmb_S2_B100.SelectedValueChanged
+    Private Sub Cmb_SelectedValueChanged(sender As System.Object, e As System.EventArgs) Handles Cmb_S1_B109.SelectedValueChanged, Cmb_S1_B108.SelectedValueChanged, Cmb_S1_B107.SelectedValueChanged, Cmb_S1_B106.SelectedValueChanged, Cmb_S1_B105.SelectedValueChanged, Cmb_S1_B104.SelectedValueChanged, Cmb_S1_B103.SelectedValueChanged, Cmb_S1_B102.SelectedValueChanged, Cmb_S1_B101.SelectedValueChanged, Cmb_S1_B100.SelectedValueChanged, Cmb_S2_B109.SelectedValueChanged, Cmb_S2_B108.SelectedValueChanged, Cmb_S2_B107.SelectedValueChanged, Cmb_S2_B106.SelectedValueChanged, Cmb_S2_B105.SelectedValueChanged, Cmb_S2_B104.SelectedValueChanged, Cmb_S2_B103.SelectedValueChanged, Cmb_S2_B102.SelectedValueChanged, Cmb_S2_B101.SelectedValueChanged, Cmb_S2_B100.SelectedValueChanged
         ' Skip changes raised while the settings are loading
         If Not loading Then
             Dim myCmd As ComboBox = CType(sender, ComboBox)

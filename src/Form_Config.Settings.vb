@@ -17,9 +17,9 @@ Partial Friend Class Form_Config
         ' Add any initialization after the InitializeComponent() call.
     End Sub
 
-    Private Sub ConfigForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub Form_Config_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
     End Sub
-    Private Sub ConfigForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form_Config_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Copies each entry field by field so edits on the form change only buttons_Config_Copy.
         ' pM.Buttons_Config stays untouched until Apply_Changes.
@@ -286,7 +286,7 @@ Partial Friend Class Form_Config
         pM.MaxJogFeed = Txt_MaxJogFeed.Text
 
         If Chk_AxisHealthCheck.Checked Then
-            ' Encoded with the same Guid that ConfigForm_Load decodes with. Unchecking stores an
+            ' Encoded with the same Guid that Form_Config_Load decodes with. Unchecking stores an
             ' empty string, which hides the option the next time the form loads.
             pM.AxisHealthCheck = EncodeString("True", glob.App_Details.Guid)
             PluginMain.AxisHealthCheckEnabled = True
