@@ -252,10 +252,9 @@ Public Class Control_Button
         ' BorderRadius is passed as the arc's box size, so the visible corner radius is half of
         ' it. With 0,0,100,40 and a border of 2 the path box is (1,1,97,37), and its right and
         ' bottom edges are at 98 and 38.
-        Dim rectangleBorderSize As Integer = m_borderWidth
 
         'Reserve the larger rectangle area for the Boarder
-        Dim objRectangle As Rectangle = New Rectangle(m_intxAxis + rectangleBorderSize - 1, m_intyAxis + rectangleBorderSize - 1, m_intWidth - (rectangleBorderSize * 2) + 1, m_intHeight - (rectangleBorderSize * 2) + 1)
+        Dim objRectangle As Rectangle = New Rectangle(m_intxAxis + m_borderWidth - 1, m_intyAxis + m_borderWidth - 1, m_intWidth - (m_borderWidth * 2) + 1, m_intHeight - (m_borderWidth * 2) + 1)
         Dim objPath As New Drawing2D.GraphicsPath
 
         objPath.AddArc(objRectangle.Left, objRectangle.Top, m_diameter, m_diameter, 180, 90)

@@ -210,21 +210,20 @@ Partial Friend Class Form_Config
 
         'This code will ensure that the text and backgroud are being set properly based 
         'on an "item's" selected state
-        Dim index As Integer = If((e.Index >= 0), e.Index, 0)
         ' The selected item always uses the blue highlight, whether or not the combo is enabled.
         If (e.State And DrawItemState.Selected) <> 0 Then
             'The item has focus so use a blue background
             e.Graphics.FillRectangle(Brushes.DeepSkyBlue, rec)
 
-            e.Graphics.DrawString(cmb.Items(index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
+            e.Graphics.DrawString(cmb.Items(e.Index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
         Else
             'The item does not have focus so use Default colors
             If cmb.Enabled = True Then
                 e.Graphics.FillRectangle(myBrush, rec)
-                e.Graphics.DrawString(cmb.Items(index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
+                e.Graphics.DrawString(cmb.Items(e.Index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
             Else
                 e.Graphics.FillRectangle(greyBrush, rec)
-                e.Graphics.DrawString(cmb.Items(index).ToString(), e.Font, greyForeBrush, e.Bounds, StringFormat.GenericDefault)
+                e.Graphics.DrawString(cmb.Items(e.Index).ToString(), e.Font, greyForeBrush, e.Bounds, StringFormat.GenericDefault)
             End If
 
         End If
@@ -252,12 +251,11 @@ Partial Friend Class Form_Config
         Dim greyForeBrush As Brush = New SolidBrush(Color.Gray)
         Dim yellowBrush As Brush = New SolidBrush(Color.Gold)
 
-        Dim index As Integer = If((e.Index >= 0), e.Index, 0)
         If (e.State And DrawItemState.Selected) <> 0 Then
             'The item has focus so use a blue background
             e.Graphics.FillRectangle(Brushes.DeepSkyBlue, rec)
 
-            e.Graphics.DrawString(cmb.Items(index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
+            e.Graphics.DrawString(cmb.Items(e.Index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
         Else
             'The item does not have focus so use Default colors
             If cmb.Enabled = True Then
@@ -265,21 +263,21 @@ Partial Friend Class Form_Config
                 Dim action As Class_UCDeck_Action
                 ' Items that match no action, such as the blank first entry, get the background
                 ' but no text.
-                action = Find_UCDeck_Action(0, cmb.Items(index).ToString())
+                action = Find_UCDeck_Action(0, cmb.Items(e.Index).ToString())
                 If action IsNot Nothing Then
                     ' Actions not yet assigned to any button are drawn in gold so the operator can
                     ' spot what is still free.
                     If buttons_Config_Copy.FindIndex(Function(v) v.ANum = action.Action_Number) = -1 Then 'NOT SELECTED
-                        e.Graphics.DrawString(cmb.Items(index).ToString(), e.Font, yellowBrush, e.Bounds, StringFormat.GenericDefault)
+                        e.Graphics.DrawString(cmb.Items(e.Index).ToString(), e.Font, yellowBrush, e.Bounds, StringFormat.GenericDefault)
                     Else
-                        e.Graphics.DrawString(cmb.Items(index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
+                        e.Graphics.DrawString(cmb.Items(e.Index).ToString(), e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
                     End If
 
 
                 End If
             Else
                 e.Graphics.FillRectangle(greyBrush, rec)
-                e.Graphics.DrawString(cmb.Items(index).ToString(), e.Font, greyForeBrush, e.Bounds, StringFormat.GenericDefault)
+                e.Graphics.DrawString(cmb.Items(e.Index).ToString(), e.Font, greyForeBrush, e.Bounds, StringFormat.GenericDefault)
             End If
 
         End If
@@ -294,7 +292,7 @@ Partial Friend Class Form_Config
     Private Sub Cmb_SelectedValueChanged(sender As System.Object, e As System.EventArgs) Handles Cmb_S1_B109.SelectedValueChanged, Cmb_S1_B108.SelectedValueChanged, Cmb_S1_B107.SelectedValueChanged, Cmb_S1_B106.SelectedValueChanged, Cmb_S1_B105.SelectedValueChanged, Cmb_S1_B104.SelectedValueChanged, Cmb_S1_B103.SelectedValueChanged, Cmb_S1_B102.SelectedValueChanged, Cmb_S1_B101.SelectedValueChanged, Cmb_S1_B100.SelectedValueChanged, Cmb_S2_B109.SelectedValueChanged, Cmb_S2_B108.SelectedValueChanged, Cmb_S2_B107.SelectedValueChanged, Cmb_S2_B106.SelectedValueChanged, Cmb_S2_B105.SelectedValueChanged, Cmb_S2_B104.SelectedValueChanged, Cmb_S2_B103.SelectedValueChanged, Cmb_S2_B102.SelectedValueChanged, Cmb_S2_B101.SelectedValueChanged, Cmb_S2_B100.SelectedValueChanged
         ' Skip changes raised while the settings are loading
         If Not loading Then
-            Dim myCmd As ComboBox = CType(sender, ComboBox)
+            Dim myCmd As ComboBox = sender
             ' The Tag holds the screen and button numbers separated by a space, for example "1
             ' 100". It must match an entry in the copy, or btn is -1 and the assignment throws.
             Dim bArg() As String = Split(myCmd.Tag, " ")

@@ -82,8 +82,7 @@ Partial Friend Class Form_Config
 
         ' Only screens with Config_Enabled set are offered in the screen list.
         For Each s As Class_Screen In Screens
-            Dim t As Boolean = s.Config_Enabled
-            If t = True Then
+            If s.Config_Enabled Then
                 Cmb_Screen.Items.Add(s.Screen_Label)
             End If
         Next
