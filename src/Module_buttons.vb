@@ -19,11 +19,7 @@ Module Module_buttons
     ''' </summary>
     Public Senders As List(Of Class_Sender) = Set_Buttons_Map()
 
-    ''' <summary>
-    ''' No return type is declared, so this returns Object, and the assignment to Senders relies on
-    ''' implicit conversion.
-    ''' </summary>
-    Function Set_Buttons_Map()
+    Function Set_Buttons_Map() As List(Of Class_Sender)
         ' Pushing encoders 1 to 3 sends 211, 222 and 233, which are buttons. Turning encoders 1 to
         ' 4 sends 210, 220, 230 and 240, which are encoders. A push and a turn share the same
         ' label, so use the flags rather than the label to tell them apart. Encoder 4 has no push

@@ -727,11 +727,7 @@ Public Module Module_globals
             ParkingInfo.P3.MacroExist = True
         End If
     End Sub
-    ''' <summary>
-    ''' There is no As clause, so the Double comes back boxed as Object and is converted again where
-    ''' it is assigned.
-    ''' </summary>
-    Private Function Find_Parking_Position(ByVal pL() As String, ByVal pType As String)
+    Private Function Find_Parking_Position(ByVal pL() As String, ByVal pType As String) As Double
         ' Only the first line holding all four substrings counts, in any order.
         ' Update_Parking_Position uses the same test, so reads and writes touch the same line;
         ' keep the predicates identical.
