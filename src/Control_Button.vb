@@ -163,17 +163,17 @@ Public Class Control_Button
             Dim labelText As String = ""
             ' Each redraw reuses the text label, so the label that took a press is still there to
             ' take its release.
-            Dim newLable As Label = Controls.OfType(Of Label)().FirstOrDefault()
-            If newLable Is Nothing Then
-                newLable = New Label
+            Dim textLabel As Label = Controls.OfType(Of Label)().FirstOrDefault()
+            If textLabel Is Nothing Then
+                textLabel = New Label
                 ' The label covers the face and takes the mouse, so its events are routed back into
                 ' the button's own press and release handling.
-                AddHandler newLable.MouseDown, AddressOf Control_Button_MouseDown
-                AddHandler newLable.MouseUp, AddressOf Control_Button_MouseUp
-                AddHandler newLable.MouseLeave, AddressOf Control_Button_MouseLeave
+                AddHandler textLabel.MouseDown, AddressOf Control_Button_MouseDown
+                AddHandler textLabel.MouseUp, AddressOf Control_Button_MouseUp
+                AddHandler textLabel.MouseLeave, AddressOf Control_Button_MouseLeave
             End If
             If Enabled Then
-                newLable.ForeColor = _ButtonEnabledTextColor
+                textLabel.ForeColor = _ButtonEnabledTextColor
                 textBrush = New SolidBrush(_ButtonEnabledTextColor)
                 If _SwitchMode = SwitchMode.Yes Then
                     If _SwitchStatus Then
@@ -185,7 +185,7 @@ Public Class Control_Button
                     labelText = _Text
                 End If
             Else
-                newLable.ForeColor = _ButtonDisabledTextColor
+                textLabel.ForeColor = _ButtonDisabledTextColor
                 textBrush = New SolidBrush(_ButtonDisabledTextColor)
                 If _SwitchMode = SwitchMode.Yes Then
                     If _SwitchStatus Then
@@ -198,30 +198,30 @@ Public Class Control_Button
                 End If
             End If
             textBrush.Dispose()
-            newLable.Enabled = True
-            newLable.Name = "lbl1"
-            newLable.BackColor = Color.Transparent
-            newLable.Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Right
-            newLable.AutoSize = False
-            newLable.TextAlign = ContentAlignment.MiddleCenter
-            newLable.Font = _TextFont
-            newLable.Text = labelText
+            textLabel.Enabled = True
+            textLabel.Name = "lbl1"
+            textLabel.BackColor = Color.Transparent
+            textLabel.Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Right
+            textLabel.AutoSize = False
+            textLabel.TextAlign = ContentAlignment.MiddleCenter
+            textLabel.Font = _TextFont
+            textLabel.Text = labelText
             ' A strip of 14 pixels is kept clear for the LED on its side. For example, Width 100,
             ' Height 40, border 2 and LED at the bottom give a label at (3,3) of size 94 x 20.
             If _LedVisible Then
                 Select Case _LedPosition
                     Case LedPosition.Bottom
-                        newLable.Location = New Point(_BorderWidth + 1, _BorderWidth + 1)
-                        newLable.Size = New Size(Width - (_BorderWidth * 2) - 2, Height - 14 - (_BorderWidth * 2) - 2)
+                        textLabel.Location = New Point(_BorderWidth + 1, _BorderWidth + 1)
+                        textLabel.Size = New Size(Width - (_BorderWidth * 2) - 2, Height - 14 - (_BorderWidth * 2) - 2)
                     Case LedPosition.Top
-                        newLable.Location = New Point(_BorderWidth + 1, _BorderWidth + 1 + 14)
-                        newLable.Size = New Size(Width - (_BorderWidth * 2) - 2, Height - 14 - (_BorderWidth * 2) - 2)
+                        textLabel.Location = New Point(_BorderWidth + 1, _BorderWidth + 1 + 14)
+                        textLabel.Size = New Size(Width - (_BorderWidth * 2) - 2, Height - 14 - (_BorderWidth * 2) - 2)
                     Case LedPosition.Left
-                        newLable.Location = New Point(_BorderWidth + 1 + 14, _BorderWidth + 1)
-                        newLable.Size = New Size(Width - 14 - (_BorderWidth * 2) - 2, Height - (_BorderWidth * 2) - 2)
+                        textLabel.Location = New Point(_BorderWidth + 1 + 14, _BorderWidth + 1)
+                        textLabel.Size = New Size(Width - 14 - (_BorderWidth * 2) - 2, Height - (_BorderWidth * 2) - 2)
                     Case LedPosition.Right
-                        newLable.Location = New Point(_BorderWidth + 1, _BorderWidth + 1)
-                        newLable.Size = New Size(Width - 14 - (_BorderWidth * 2) - 2, Height - (_BorderWidth * 2) - 2)
+                        textLabel.Location = New Point(_BorderWidth + 1, _BorderWidth + 1)
+                        textLabel.Size = New Size(Width - 14 - (_BorderWidth * 2) - 2, Height - (_BorderWidth * 2) - 2)
                 End Select
 
                 ' The timer only starts or stops here, so a change to LedFlashing takes effect on
@@ -236,13 +236,13 @@ Public Class Control_Button
                     Exit Sub
                 End If
             Else
-                newLable.Location = New Point(_BorderWidth + 1, _BorderWidth + 1)
-                newLable.Size = New Size(Width - (_BorderWidth * 2) - 2, Height - (_BorderWidth * 2) - 2)
+                textLabel.Location = New Point(_BorderWidth + 1, _BorderWidth + 1)
+                textLabel.Size = New Size(Width - (_BorderWidth * 2) - 2, Height - (_BorderWidth * 2) - 2)
             End If
 
             Image = drawingArea
 
-            Controls.Add(newLable)
+            Controls.Add(textLabel)
             Refresh()
             Drawing = False
         End If
