@@ -658,13 +658,13 @@ Public Module Module_globals
         End If
     End Sub
 
-    Public Sub Update_Parking_Macro(profileName As String, mNUm As String)
+    Public Sub Update_Parking_Macro(profileName As String, mNum As String)
         ' Must build the same folder as Load_Parking_Macros, so both lines have to change
         ' together.
         Dim mPath As String = Application.StartupPath & IO.Path.DirectorySeparatorChar & "Profiles" & IO.Path.DirectorySeparatorChar & "Macro_" & IO.Path.GetFileName(profileName).Replace(".pro", "") & IO.Path.DirectorySeparatorChar
-        ' mNUm must be exactly "M200", "M201" or "M202". Any other value, including lower case,
+        ' mNum must be exactly "M200", "M201" or "M202". Any other value, including lower case,
         ' writes nothing.
-        Select Case mNUm
+        Select Case mNum
             Case "M200"
                 ' MacroExist is set only by Load_Parking_Macros, so a slot is written only if its
                 ' macro was loaded earlier. Without that load MacroLines is Nothing and the update

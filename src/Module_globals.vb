@@ -769,14 +769,14 @@ Public Module Module_globals
     End Sub
 
     ''' <summary>
-    ''' mNUm must be exactly "M200", "M201" or "M202"; any other value writes nothing. The lines
+    ''' mNum must be exactly "M200", "M201" or "M202"; any other value writes nothing. The lines
     ''' written are the ones held from the last Load_Parking_Macros, so profileName should be the
     ''' one passed there. Otherwise another profile's folder receives them.
     ''' </summary>
-    Sub Update_Parking_Macro(ByVal profileName As String, ByVal mNUm As String)
+    Sub Update_Parking_Macro(ByVal profileName As String, ByVal mNum As String)
         ' This must build the same path as Load_Parking_Macros.
         Dim _p As String = Application.StartupPath & Path.DirectorySeparatorChar & "Profiles" & Path.DirectorySeparatorChar & "Macro_" & Path.GetFileName(profileName).Replace(".pro", "") & Path.DirectorySeparatorChar
-        Select Case mNUm
+        Select Case mNum
             Case "M200"
                 ' MacroExist guards MacroLines, which stays Nothing for a macro that was not
                 ' loaded.
