@@ -159,7 +159,6 @@ Public Class Control_Button
             topTolower.Dispose()
 
 
-            Dim textBrush As SolidBrush
             Dim labelText As String = ""
             ' Each redraw reuses the text label, so the label that took a press is still there to
             ' take its release.
@@ -174,7 +173,6 @@ Public Class Control_Button
             End If
             If Enabled Then
                 textLabel.ForeColor = _ButtonEnabledTextColor
-                textBrush = New SolidBrush(_ButtonEnabledTextColor)
                 If _SwitchMode = SwitchMode.Yes Then
                     If _SwitchStatus Then
                         labelText = _SwitchOnLabel
@@ -186,7 +184,6 @@ Public Class Control_Button
                 End If
             Else
                 textLabel.ForeColor = _ButtonDisabledTextColor
-                textBrush = New SolidBrush(_ButtonDisabledTextColor)
                 If _SwitchMode = SwitchMode.Yes Then
                     If _SwitchStatus Then
                         labelText = _SwitchOnLabel
@@ -197,7 +194,6 @@ Public Class Control_Button
                     labelText = _Text
                 End If
             End If
-            textBrush.Dispose()
             textLabel.Enabled = True
             textLabel.Name = "lbl1"
             textLabel.BackColor = Color.Transparent
